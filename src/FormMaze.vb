@@ -5,9 +5,9 @@ Public Class FormMaze
     Public X As Integer
     Public Y As Integer
     Public Scale_int As Integer
-    Public Path As List(Of Block)
+    Public Path As New List(Of Block)
     Public CurrentBlock As Integer
-    Public Solution As List(Of Block)
+    Public Solution As New List(Of Block)
     Public StopDrawing As Boolean
     Public ShowSolution As Boolean
     Public Solved As Boolean

@@ -3,7 +3,7 @@
 ''' kept in FormMaze.Solution until FormMaze.Solved is set.
 ''' </summary>
 Public Class MazeCreator
-    Dim R As RandomNumber
+    Dim R As New RandomNumber
     Dim EndPt As Point
     Public Sub CreatePath()
         Dim Choice As Integer = 0
