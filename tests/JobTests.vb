@@ -129,7 +129,8 @@ Public Class JobTests
             Assert.Equal(expected, PlayerOf(m))
             If expected = target Then moved += 1
         Next
-        Assert.InRange(moved, 2, 8)
+        ' From (0, 0) Right or Down opens; the other keys meet the edge or the wall at (1, 1).
+        Assert.Equal(4, moved)
     End Sub
 
     <Fact>
