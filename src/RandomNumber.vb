@@ -6,7 +6,7 @@ Public Class RandomNumber
         Static Seed As Integer = 0
         Dim Rnd As Integer = 0
         Seed = Seed + 1
-        If Seed > 1000 Then Seed = 0
+        If Seed > 1000 Then Seed = 1
         Rnd = My.Computer.Clock.LocalTime.Millisecond
         Rnd = Rnd * Seed
         Do While Rnd >= Max
