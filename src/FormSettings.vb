@@ -16,9 +16,14 @@ Public Class FormSettings
             Me.Hide()
         ElseIf IsNumeric(TextBoxX.Text) = True And IsNumeric(TextBoxY.Text) = True And IsNumeric(TextBoxScale.Text) = True Then
             ' CInt rounds decimal input, so 12.6 becomes 13.
-            FormMaze.X = CInt(TextBoxX.Text)
-            FormMaze.Y = CInt(TextBoxY.Text)
-            FormMaze.Scale_int = CInt(TextBoxScale.Text)
+            Try
+                FormMaze.X = CInt(TextBoxX.Text)
+                FormMaze.Y = CInt(TextBoxY.Text)
+                FormMaze.Scale_int = CInt(TextBoxScale.Text)
+            Catch ex As OverflowException
+                MessageBox.Show("Please enter smaller numbers.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return
+            End Try
             FormMaze.Show()
             Me.Hide()
         Else

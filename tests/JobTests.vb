@@ -50,8 +50,9 @@ Public Class JobTests
 
     <Fact>
     Public Sub BadInputShowsErrorAndNoMaze()
-        For Each boxes In {({"abc", "5", "5"}), ({"5", "", "5"})}
-            Assert.Equal("Please only enter numbers.", MessageShownBy(Sub() Generate(boxes(0), boxes(1), boxes(2))))
+        Const NotNumbers = "Please only enter numbers."
+        For Each boxes In {({"abc", "5", "5", NotNumbers}), ({"5", "", "5", NotNumbers}), ({"5", "99999999999", "5", "Please enter smaller numbers."})}
+            Assert.Equal(boxes(3), MessageShownBy(Sub() Generate(boxes(0), boxes(1), boxes(2))))
             Assert.False(Maze().Visible)
             Assert.True(Settings().Visible)
         Next
@@ -169,5 +170,14 @@ Public Class JobTests
         For i = 1 To 3000
             Assert.InRange(r.NewNumber(4), 0, 3)
         Next
+        ' The call count must not wrap to 0, or the call after the wrap always gives 0.
+        Dim afterWrap As New List(Of Integer)
+        For t = 1 To 3
+            Dim fresh As New RandomNumber
+            For i = 1 To 1000 : fresh.NewNumber(Integer.MaxValue) : Next
+            Threading.Thread.Sleep(2)
+            afterWrap.Add(fresh.NewNumber(Integer.MaxValue))
+        Next
+        Assert.Contains(afterWrap, Function(n) n <> 0)
     End Sub
 End Class
