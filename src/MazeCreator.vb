@@ -125,9 +125,6 @@ Public Class MazeCreator
     ''' </summary>
     Private Sub Backtrack()
         FormMaze.CurrentBlock = FormMaze.Path.Count - 1
-        Dim Visitedcheck As New Point
-        Visitedcheck.X = FormMaze.Path(FormMaze.CurrentBlock).Pt.X
-        Visitedcheck.Y = FormMaze.Path(FormMaze.CurrentBlock).Pt.Y
         Do While FormMaze.CurrentBlock >= 0
             If FormMaze.Path(FormMaze.CurrentBlock).Visit = True Then
                 FormMaze.CurrentBlock = FormMaze.CurrentBlock - 1
