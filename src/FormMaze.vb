@@ -133,8 +133,7 @@ Public Class FormMaze
         If Me.Player = New Point(X - 1, Y - 1) Then
             ShowSolution = True
             Me.Invalidate()
-            Dim stop1 As DateTime = DateTime.Now
-            Dim seconds As Integer = DateDiff(DateInterval.Second, Start, stop1)
+            Dim seconds As Integer = DateDiff(DateInterval.Second, Start, DateTime.Now)
             MessageBox.Show("You won in " & seconds & " sec!")
             Me.Close()
         End If
