@@ -102,7 +102,7 @@ Public Class MazeCreator
     ''' </summary>
     Private Function IsFree(ByRef i As Integer, ByRef NextX As Integer, ByRef NextY As Integer) As Boolean
         Dim Check As New Point
-        Dim x As Integer
+        Dim Counter As Integer
         IsFree = True
         Check.X = FormMaze.Path(FormMaze.CurrentBlock).Pt.X + NextX
         Check.Y = FormMaze.Path(FormMaze.CurrentBlock).Pt.Y + NextY
@@ -112,8 +112,8 @@ Public Class MazeCreator
         End If
         ' Any cell already in Path blocks the move, opening or landing. The scan grows linearly
         ' with Path.
-        For x = FormMaze.Path.Count - 1 To 0 Step -1
-            If FormMaze.Path(x).Pt = Check Then
+        For Counter = FormMaze.Path.Count - 1 To 0 Step -1
+            If FormMaze.Path(Counter).Pt = Check Then
                 IsFree = False
                 Exit For
             End If
